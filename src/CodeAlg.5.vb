@@ -1,4 +1,7 @@
 Partial Module CodeAlg
+Public Property Окно10Кнопка20 As runB
+Public Property Окно10Кнопка30 As runB
+Public Property Окно10Кнопка40 As runB
 Public Property Окно10Кнопка50 As runB
 Public Property Окно10Кнопка60 As runB
 Public Property Окно10Бегунок10 As runTb
