@@ -70,7 +70,7 @@ Module Zapusk
 
   ' The folder of App.exe.
   Function ProgramFolder() As String
-    Return IO.Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location)
+    Return IO.Path.GetDirectoryName(New Uri(Reflection.Assembly.GetExecutingAssembly().CodeBase).LocalPath)
   End Function
 
   Function DaOrNet(ByVal text As String) As Boolean
