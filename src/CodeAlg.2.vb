@@ -1,6 +1,4 @@
 Option Explicit On
-Imports System.IO.File
-Imports System.Data.OleDb
 
 Partial Module CodeAlg
 

@@ -1,5 +1,3 @@
-Imports peremens
-
 Partial Module CodeAlg
 
 
