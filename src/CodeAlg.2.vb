@@ -6,7 +6,7 @@ Partial Module CodeAlg
         ' Skipped while the project is still initialising, so a press at that point creates no
         ' event context and writes nothing.
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim ___Analof1 As New PropertysSobyt(Окно10Кнопка20.MyObj, e, Nothing, "Клик")
+        Dim sobyt As New PropertysSobyt(Окно10Кнопка20.MyObj, e, Nothing, "Клик")
         ' Only one of these independent checks can match, because Список1 holds one choice. Player
         ' number N in Текст1 maps to table row N-1.
         If returnBoolean(UCase(RunProj.GetObjFromUniqName("Окно1.Список1").Props.Text) = UCase("Профессию")) Then
@@ -62,7 +62,7 @@ Partial Module CodeAlg
         ' Cleared after every press, even when no branch matched, so the next press needs the
         ' player number entered again.
         RunProj.GetObjFromUniqName("Окно1.Текст1").Props.Text = ""
-        ___Analof1.Zavershit()
+        sobyt.Zavershit()
     End Sub
 
 
