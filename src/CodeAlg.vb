@@ -9,7 +9,7 @@ Partial Module CodeAlg
   Sub Окно10Окно10_DisposedEnd(ByVal sender As Object, ByVal e As System.EventArgs)
     ' Set isCLOSING before exiting so the closing handlers of other windows close them instead of
     ' cancelling and hiding.
-    If DaOrNet(Окно10Окно10.Props.MainForm) Then proj.isCLOSING = True : Application.Exit()
+    If DaOrNet(Окно10Окно10.Props.MainForm) Then RunProj.isCLOSING = True : Application.Exit()
   End Sub
 
   Sub Окно10Окно10_FormClosingNado(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
@@ -17,7 +17,7 @@ Partial Module CodeAlg
     ' is exiting.
     If DaOrNet(Окно10Окно10.Props.ForbidClose) Then
       e.Cancel = True
-    ElseIf UCase(Окно10Окно10.Props.MainForm) = UCase(trans("Да", False, False, False, False)) Or proj.isCLOSING Then
+    ElseIf UCase(Окно10Окно10.Props.MainForm) = UCase(trans("Да", False, False, False, False)) Or RunProj.isCLOSING Then
       Окно10Окно10.Hide() 'чтобы при закрытии Ярлык сразу исчезал (а не несколько секунд висел на экране до полного закрытия приложения)
       Application.Exit()
     Else
@@ -56,13 +56,13 @@ Partial Module CodeAlg
 #Region "Полезные_объекты0"
 
   Sub _Полезные_объекты0_Полезные_объекты0_DisposedEnd(ByVal sender As Object, ByVal e As System.EventArgs)
-    If DaOrNet(_Полезные_объекты0_Полезные_объекты0.Props.MainForm) Then proj.isCLOSING = True : Application.Exit()
+    If DaOrNet(_Полезные_объекты0_Полезные_объекты0.Props.MainForm) Then RunProj.isCLOSING = True : Application.Exit()
   End Sub
 
   Sub _Полезные_объекты0_Полезные_объекты0_FormClosingNado(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
     If DaOrNet(_Полезные_объекты0_Полезные_объекты0.Props.ForbidClose) Then
       e.Cancel = True
-    ElseIf UCase(_Полезные_объекты0_Полезные_объекты0.Props.MainForm) = UCase(trans("Да", False, False, False, False)) Or proj.isCLOSING Then
+    ElseIf UCase(_Полезные_объекты0_Полезные_объекты0.Props.MainForm) = UCase(trans("Да", False, False, False, False)) Or RunProj.isCLOSING Then
       _Полезные_объекты0_Полезные_объекты0.Hide() 'чтобы при закрытии Ярлык сразу исчезал (а не несколько секунд висел на экране до полного закрытия приложения)
       Application.Exit()
     Else

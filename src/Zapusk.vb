@@ -2,7 +2,7 @@
 ' every handler of CodeAlg to its control's event and runs Окно1.
 Module Zapusk
 
-  Public RunProj As New RunningProject, proj As RunningProject = RunProj
+  Public RunProj As New RunningProject
 
   Sub Main()
     Start()

@@ -8,7 +8,7 @@ Module Program
   Sub StartShown()
     Dim folder = Path.Combine(ProgramFolder(), "Бункер")
     If Directory.Exists(folder) Then Directory.Delete(folder, True)
-    proj.isCLOSING = False
+    RunProj.isCLOSING = False
     Start()
     Окно10Окно10.Show()
   End Sub

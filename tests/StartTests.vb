@@ -44,7 +44,7 @@ Public Class StartTests
     StartShown()
     Окно10Окно10.Close()
     Assert.True(Окно10Окно10.IsDisposed)
-    Assert.True(proj.isCLOSING)
+    Assert.True(RunProj.isCLOSING)
   End Sub
 
 End Class
