@@ -18,7 +18,7 @@ Public Class CardsTests
   End Sub
 
   <Fact>
-  Sub J2_NewProfessionIsNoneThatAPlayerHolds()
+  Sub NewProfessionIsNoneThatAPlayerHolds()
     StartShown()
     Choose("Список1", "Профессию")
     For draw = 1 To 30
@@ -33,7 +33,7 @@ Public Class CardsTests
   End Sub
 
   <Fact>
-  Sub J2_NewHealthTraitAndPhobia()
+  Sub NewHealthTraitAndPhobia()
     StartShown()
     For Each choice In {"Здоровье", "Черту характера", "Фобию"}
       Choose("Список1", choice)
@@ -48,7 +48,7 @@ Public Class CardsTests
   End Sub
 
   <Fact>
-  Sub J2_NoChoiceWritesNothing()
+  Sub NoChoiceWritesNothing()
     StartShown()
     Type("Текст1", "3")
     Press("Кнопка2")
@@ -57,7 +57,7 @@ Public Class CardsTests
   End Sub
 
   <Fact>
-  Sub J3_TwoPlayersSwapACard()
+  Sub TwoPlayersSwapACard()
     StartShown()
     For Each swap In {({"Здоровьем", "Новое здоровье: "}, 23, 5), ({"Фобией", "Новая фобия: "}, 24, 7), ({"Багажом", "Новый багаж: "}, 25, 10)}
       Dim col = swap.Item2, names = swap.Item3
@@ -74,7 +74,7 @@ Public Class CardsTests
   End Sub
 
   <Theory, InlineData(6), InlineData(8)>
-  Sub J4_ProfessionsPassRound(ByVal count As Integer)
+  Sub ProfessionsPassRound(ByVal count As Integer)
     StartShown()
     Cell(2, 1) = count
     Press("Кнопка4")
@@ -88,7 +88,7 @@ Public Class CardsTests
   End Sub
 
   <Theory, InlineData("Кнопка5", 30), InlineData("Кнопка6", -30)>
-  Sub J5_J6_PlayerAgesBy30Years(ByVal button As String, ByVal years As Integer)
+  Sub PlayerAgesBy30Years(ByVal button As String, ByVal years As Integer)
     StartShown()
     Dim age = CInt(Cell(4, 22)) + years
     Type("Текст4", "5")
@@ -103,7 +103,7 @@ Public Class CardsTests
   End Sub
 
   <Fact>
-  Sub J11_PlayerNumberFieldsTakeDigits()
+  Sub PlayerNumberFieldsTakeDigits()
     StartShown()
     For Each box In {"Текст1", "Текст2", "Текст3", "Текст4"}
       For Each key In {"a"c, "7"c, ChrW(Keys.Back)}

@@ -1,14 +1,14 @@
 Public Class OptionsTests
 
   <Fact>
-  Sub J7_SliderValueShowsInНадпись1()
+  Sub SliderValueShowsInНадпись1()
     StartShown()
     Obj("Бегунок1").Value = 7
     Assert.Equal("7", Obj("Надпись1").Text)
   End Sub
 
   <Fact>
-  Sub J8_Галочка2SwitchesTheSlider()
+  Sub Галочка2SwitchesTheSlider()
     StartShown()
     Obj("Галочка2").Checked = False
     Assert.False(Obj("Бегунок1").Enabled)
@@ -17,7 +17,7 @@ Public Class OptionsTests
   End Sub
 
   <Fact>
-  Sub J9_Галочка3KeepsОкно1OnTop()
+  Sub Галочка3KeepsОкно1OnTop()
     StartShown()
     Obj("Галочка3").Checked = True
     Assert.True(Окно10Окно10.TopMost)
@@ -27,7 +27,7 @@ Public Class OptionsTests
 
   ' A recording xdg-open first on PATH stands for the browser.
   <Fact>
-  Sub J10_ДонатOpensItsAddressOnlyWithInternetLink()
+  Sub ДонатOpensItsAddressOnlyWithInternetLink()
     StartShown()
     Dim folder = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
     Dim record = Path.Combine(folder, "opened")

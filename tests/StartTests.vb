@@ -1,7 +1,7 @@
 Public Class StartTests
 
   <Fact>
-  Sub J1_StartPutsEveryObjectOnОкно1AndFillsTheTable()
+  Sub StartPutsEveryObjectOnОкно1AndFillsTheTable()
     StartShown()
     Assert.False(RunProj.isINITIALIZATED)
     Assert.Same(Окно10Окно10, Obj("Окно1"))
@@ -18,7 +18,7 @@ Public Class StartTests
   End Sub
 
   <Fact>
-  Sub J12_AWindowThatIsNotTheMainOneOnlyHides()
+  Sub AWindowThatIsNotTheMainOneOnlyHides()
     StartShown()
     Dim useful = _Полезные_объекты0_Полезные_объекты0
     useful.Show()
@@ -31,7 +31,7 @@ Public Class StartTests
   End Sub
 
   <Fact>
-  Sub J12_ForbidCloseKeepsTheWindowOpen()
+  Sub ForbidCloseKeepsTheWindowOpen()
     StartShown()
     Окно10Окно10.Props.ForbidClose = "Да"
     Окно10Окно10.Close()
@@ -40,7 +40,7 @@ Public Class StartTests
   End Sub
 
   <Fact>
-  Sub J12_ClosingTheMainWindowEndsTheProgram()
+  Sub ClosingTheMainWindowEndsTheProgram()
     StartShown()
     Окно10Окно10.Close()
     Assert.True(Окно10Окно10.IsDisposed)
