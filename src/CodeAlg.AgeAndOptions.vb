@@ -11,7 +11,7 @@ Public Sub Окно10Кнопка50_Click(sender As Object, e As EventArgs)
 ' While RunProj.isINITIALIZATED is True, every handler returns before doing anything.
 If RunProj.isINITIALIZATED = True Then Exit Sub
 Dim sobi As New PropertysSobyt(Окно10Кнопка50.MyObj, e, Nothing, "Клик")
-' Text4 holds a 1-based player number, and the row index is that number minus 1. For example,
+' Текст4 holds a 1-based player number, and the row index is that number minus 1. For example,
 ' player 3 updates row 2 of column "22".
 RunProj.GetObjFromUniqName("Окно1.Таблица1").Props.Itemvalue(ToDouble(RunProj.GetObjFromUniqName("Окно1.Текст4").Props.Text) - 1, "22") = ToDouble(RunProj.GetObjFromUniqName("Окно1.Таблица1").Props.Itemvalue(ToDouble(RunProj.GetObjFromUniqName("Окно1.Текст4").Props.Text) - 1, "22")) + 30 ' обновляем данные в таблице  
 RunProj.GetObjFromUniqName("_Полезные объекты._Файлы и папки").Props.Appendtext("\Бункер\" & RunProj.GetObjFromUniqName("Окно1.Текст4").Props.Text & ".txt", "Новый возраст: " & RunProj.GetObjFromUniqName("Окно1.Таблица1").Props.Itemvalue(ToDouble(RunProj.GetObjFromUniqName("Окно1.Текст4").Props.Text) - 1, "22") & "." & vbCrLf & "" & "Новый стаж профессии: " & Props.RandomNumber(ToDouble(RunProj.GetObjFromUniqName("Окно1.Таблица1").Props.Itemvalue(ToDouble(RunProj.GetObjFromUniqName("Окно1.Текст4").Props.Text) - 1, "22")) - 17) - 1 & "." & vbCrLf & "" & "Новый стаж хобби: " & Props.RandomNumber(ToDouble(RunProj.GetObjFromUniqName("Окно1.Таблица1").Props.Itemvalue(ToDouble(RunProj.GetObjFromUniqName("Окно1.Текст4").Props.Text) - 1, "22")) - 17) - 1 & "." & vbCrLf & "", "по умолчанию")
